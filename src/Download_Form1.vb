@@ -67,10 +67,6 @@ Public Class Download_Form1
         Application.Exit()
     End Sub
 
-    Private Sub Download_Form1_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
-        Application.Exit()
-    End Sub
-
     Private Sub Timer_Error_Tick(sender As Object, e As EventArgs) Handles Timer_Error.Tick
         If Label_Download.Text = "0,00 MB / 0,00 MB" Then
             Timer_Error.Enabled = False

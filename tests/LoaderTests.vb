@@ -40,6 +40,15 @@ Public Class LoaderTests
         Assert.Equal({before("X") + 30, before("Y") + 20}, {after("X"), after("Y")})
     End Sub
 
+    <Fact>
+    Public Sub CloseButton_EndsTheProgramWithExitCodeZero()
+        Start("Hello.exe english")
+        Dim shown = Window()
+        Xdotool($"mousemove {shown("X") + shown("WIDTH") - 25} {shown("Y") + 26} click 1")
+        Assert.True(Loader.WaitForExit(5000))
+        Assert.Equal(0, Loader.ExitCode)
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         If Loader IsNot Nothing AndAlso Not Loader.HasExited Then Loader.Kill()
         Directory.Delete(Work, True)
