@@ -6,7 +6,7 @@ Public Class Download_Form1
 
     Private Sub Download_Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
-            Dim kontrol As HttpWebRequest = HttpWebRequest.Create("https://files.example/loader/loader.php")
+            Dim kontrol As HttpWebRequest = HttpWebRequest.Create(My.Settings.Server & "loader.php")
             Dim kontrol2 As HttpWebResponse = kontrol.GetResponse()
             Dim sr As New StreamReader(kontrol2.GetResponseStream())
             Dim oku As String = sr.ReadToEnd()
@@ -46,7 +46,7 @@ Public Class Download_Form1
     Private Sub Timer_Download_Tick(sender As Object, e As EventArgs) Handles Timer_Download.Tick
         Timer_Download.Enabled = False
         AddHandler indir.DownloadProgressChanged, AddressOf ProgChanged
-        indir.DownloadFileAsync(New Uri("https://files.example/loader/Download/" & Loader_Form1.Text_Select.Text), "Resources\" & Loader_Form1.Text_Select.Text)
+        indir.DownloadFileAsync(New Uri(My.Settings.Server & "Download/" & Loader_Form1.Text_Select.Text), "Resources\" & Loader_Form1.Text_Select.Text)
     End Sub
 
     Private Sub ProgChanged(sender As Object, e As System.Net.DownloadProgressChangedEventArgs)
