@@ -27,7 +27,7 @@ Public Class Download_Form1
 
     Private Sub Timer_Kontrol_Tick(sender As Object, e As EventArgs) Handles Timer_Kontrol.Tick
         Try
-            If (File.Exists("Resources\" & Loader_Form1.Text_Select.Text)) Then
+            If (File.Exists(Path.Combine("Resources", Loader_Form1.Text_Select.Text))) Then
                 Timer_Kontrol.Enabled = False
                 Process.Start("Resources\" & Loader_Form1.Text_Select.Text)
                 Application.Exit()
