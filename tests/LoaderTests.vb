@@ -79,8 +79,7 @@ Public Class LoaderTests
         Start("Hello.exe english")
         Dim shown = Window()
         Xdotool($"mousemove {shown("X") + shown("WIDTH") - 25} {shown("Y") + 26} click 1")
-        Assert.True(Loader.WaitForExit(5000))
-        Assert.Equal(0, Loader.ExitCode)
+        Assert.True(EndsWithExitCodeZero())
     End Sub
 
     Private Function EndsWithExitCodeZero() As Boolean
