@@ -10,6 +10,7 @@ Public Class LoaderTests
 
     Private Shared ReadOnly Output As String = AppDomain.CurrentDomain.BaseDirectory
     Private Shared ReadOnly StubServer As String = Path.GetFullPath(Path.Combine(Output, "../../../../stubs/server"))
+    Private Shared ReadOnly HandedOut As String = Path.Combine(StubServer, "loader", "Download", "Hello.exe")
     Private ReadOnly Work As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
     Private ReadOnly Resources As String = Path.Combine(Work, "Resources")
     Private ReadOnly Port As Integer
@@ -100,13 +101,13 @@ Public Class LoaderTests
         Serve()
         Start("Hello.exe english")
         Assert.True(EndsWithExitCodeZero())
-        Assert.Equal(File.ReadAllBytes(Path.Combine(StubServer, "loader", "Download", "Hello.exe")), File.ReadAllBytes(Path.Combine(Resources, "Hello.exe")))
+        Assert.Equal(File.ReadAllBytes(HandedOut), File.ReadAllBytes(Path.Combine(Resources, "Hello.exe")))
         Assert.True(Arrived("started.txt"))
     End Sub
 
     <Fact>
     Public Sub AlreadyDownloaded_StartsTheProgramWithoutDownloadingIt()
-        File.Copy(Path.Combine(StubServer, "loader", "Download", "Hello.exe"), Path.Combine(Resources, "Hello.exe"))
+        File.Copy(HandedOut, Path.Combine(Resources, "Hello.exe"))
         Serve("1.0.0.0")
         Start("Hello.exe english")
         Assert.True(EndsWithExitCodeZero())
