@@ -10,6 +10,8 @@ Public Class Download_Form1
             Dim kontrol2 As HttpWebResponse = kontrol.GetResponse()
             Dim sr As New StreamReader(kontrol2.GetResponseStream())
             Dim oku As String = sr.ReadToEnd()
+            sr.Close()
+            kontrol2.Close()
             Dim versiyon As String = Application.ProductVersion
 
             If oku.Contains(versiyon) Then
