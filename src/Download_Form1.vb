@@ -57,7 +57,7 @@ Public Class Download_Form1
     End Sub
 
     Private Sub Timer_Bekle_Tick(sender As Object, e As EventArgs) Handles Timer_Bekle.Tick
-        If Progress_Status.Value = Progress_Status.Maximum Then
+        If Progress_Status.Value = Progress_Status.Maximum AndAlso Not indir.IsBusy Then
             Timer_Bekle.Enabled = False
             System.Threading.Thread.Sleep(500)
             Process.Start("Resources\" & Loader_Form1.Text_Select.Text)
