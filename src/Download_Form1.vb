@@ -48,12 +48,21 @@ Public Class Download_Form1
     Private Sub Timer_Download_Tick(sender As Object, e As EventArgs) Handles Timer_Download.Tick
         Timer_Download.Enabled = False
         AddHandler indir.DownloadProgressChanged, AddressOf ProgChanged
+        AddHandler indir.DownloadFileCompleted, AddressOf DownloadCompleted
         indir.DownloadFileAsync(New Uri(My.Settings.Server & "Download/" & Loader_Form1.Text_Select.Text), "Resources\" & Loader_Form1.Text_Select.Text)
     End Sub
 
     Private Sub ProgChanged(sender As Object, e As System.Net.DownloadProgressChangedEventArgs)
         Progress_Status.Value = e.ProgressPercentage
         Label_Download.Text = String.Format("{0} MB / {1} MB", Decimal.Divide(Decimal.Divide(e.BytesReceived, 1024), 1024).ToString("0.00"), Decimal.Divide(Decimal.Divide(e.TotalBytesToReceive, 1024), 1024).ToString("0.00"))
+    End Sub
+
+    Private Sub DownloadCompleted(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
+        ' A failed download brings the download-problem prompt, as one that shows nothing does.
+        If e.Error IsNot Nothing Then
+            Label_Download.Text = "0,00 MB / 0,00 MB"
+            Timer_Error.Enabled = True
+        End If
     End Sub
 
     Private Sub Timer_Bekle_Tick(sender As Object, e As EventArgs) Handles Timer_Bekle.Tick
