@@ -35,7 +35,7 @@ Public Class Download_Form1
                 Application.Exit()
             Else
                 Progress_Status.Style = ProgressBarStyle.Blocks
-                Progress_Status.MarqueeAnimationSpeed = "100"
+                Progress_Status.MarqueeAnimationSpeed = 100
                 Timer_Kontrol.Enabled = False
                 Timer_Bekle.Enabled = True
                 Timer_Download.Enabled = True
